@@ -21,6 +21,11 @@ Partial Public Class ObjectBindingForm
 
     Dim persons As New ArrayList
 
+    <STAThread()> _
+    Public Shared Sub Main()
+        Application.Run(New ObjectBindingForm())
+    End Sub
+
     Private Sub ObjectBindingForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         persons.Add(New Person("Joe", "Doe", #1/3/1960#, False))
         persons.Add(New Person("Robert", "Smith", #11/23/1962#, False))
@@ -76,6 +81,8 @@ Partial Public Class ObjectBindingForm
 
         ' Delete the item
         manager.RemoveAt(manager.Position)
+        ' An ArrayList raises no change notice, so the bound controls are refreshed here.
+        manager.Refresh()
 
         ' Stay in the same record
         manager.Position = Math.Min(manager.Position, manager.Count - 1)
