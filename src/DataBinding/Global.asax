@@ -1,0 +1,1 @@
+<%@ Application Inherits="databinding.Global" Language="C#" %>
