@@ -119,7 +119,7 @@ class Session(Stream stream, string dataDir, List<string> databases)
             EnvChange(w, 1, B(database), B("master"));
             EnvChange(w, 7, [5, .. Collation], [0]);
             EnvChange(w, 4, B(PacketSize.ToString()), B(PacketSize.ToString()));
-            var program = B("Microsoft SQL Server");
+            var program = B("SQL Server stand-in");
             w.Write((byte)0xAD);
             w.Write((ushort)(1 + 4 + program.Length + 4));
             w.Write([1, 0x74, 0, 0, 4]);

@@ -125,12 +125,17 @@ public class DataBindingPagesTests
     }
 
     [Fact]
-    public void HyperlinksLeadToMoreInfo()
+    public void HyperlinksLinkEachEmployeeToMoreInfo()
     {
         browser.Get("DataBinding/datagrid/Hyperlinks.aspx");
         Assert.Contains("http://127.0.0.1:8080/DataBinding/datagrid/Hyperlinks.aspx<hr>", browser.Html);
         browser.Click("Load", 0, "txtCommand", "SELECT * FROM Employees");
         Assert.Contains("<a href=\"moreinfo.aspx?id=3\">Hudson</a>", browser.Html);
+    }
+
+    [Fact]
+    public void MoreInfoShowsAnEmployeeOrRefusesABadId()
+    {
         Assert.Contains("<b>3 - Hudson, Ellen</b><br>Sales Representative<hr><i>Studied chemistry before sales.</i>",
             browser.Get("DataBinding/datagrid/moreinfo.aspx?id=3"));
         Assert.Equal("Neplatné ID.", browser.Get("DataBinding/datagrid/moreinfo.aspx?id=0"));

@@ -1,3 +1,4 @@
+-- Seed of the SQL Server stand-in: the database Clinic, invented data.
 CREATE TABLE Patients (PatientID INTEGER PRIMARY KEY, LName NVARCHAR(50) NOT NULL, FName NVARCHAR(50) NOT NULL);
 CREATE TABLE Visits (
   VisitID INTEGER PRIMARY KEY, PatientID INT NOT NULL REFERENCES Patients(PatientID), VDate DATETIME NOT NULL);

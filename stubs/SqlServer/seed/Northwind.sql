@@ -1,3 +1,4 @@
+-- Seed of the SQL Server stand-in: the database Northwind, invented data.
 CREATE TABLE Employees (
   employeeid INT PRIMARY KEY, lastname NVARCHAR(20) NOT NULL, firstname NVARCHAR(10) NOT NULL,
   title NVARCHAR(30), hiredate DATETIME, country NVARCHAR(15), notes NTEXT);

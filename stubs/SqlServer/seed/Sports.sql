@@ -1,3 +1,4 @@
+-- Seed of the SQL Server stand-in: the database Sports, invented data.
 CREATE TABLE Teams (TeamID INT PRIMARY KEY, TeamName NVARCHAR(50) NOT NULL);
 CREATE TABLE Players (
   PlayerID INTEGER PRIMARY KEY, LName NVARCHAR(50) NOT NULL, FName NVARCHAR(50) NOT NULL,

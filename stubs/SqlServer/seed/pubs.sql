@@ -1,3 +1,4 @@
+-- Seed of the SQL Server stand-in: the database pubs, invented data.
 CREATE TABLE authors (
   au_id NVARCHAR(11) PRIMARY KEY, au_lname NVARCHAR(40) NOT NULL, au_fname NVARCHAR(20) NOT NULL,
   phone NVARCHAR(12), city NVARCHAR(20), state NVARCHAR(2), contract BIT NOT NULL);
