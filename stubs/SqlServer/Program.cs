@@ -82,7 +82,7 @@ class Session(Stream stream, string dataDir, List<string> databases)
     void Send(byte[] message)
     {
         byte id = 1;
-        for (int offset = 0; offset < message.Length || offset == 0; offset += PacketSize - 8)
+        for (int offset = 0; ; offset += PacketSize - 8)
         {
             var size = Math.Min(PacketSize - 8, message.Length - offset);
             var last = offset + size >= message.Length;
@@ -218,7 +218,7 @@ class Session(Stream stream, string dataDir, List<string> databases)
                 {
                     if (reader.FieldCount > 0) { Rows(w, reader, done); results++; }
                 } while (reader.NextResult());
-                if (results == 0) Done(w, done, 0x10, reader.RecordsAffected);
+                if (results == 0) Done(w, done, 0x11, reader.RecordsAffected);
             }
             catch (SqliteException e)
             {
@@ -232,7 +232,7 @@ class Session(Stream stream, string dataDir, List<string> databases)
                 w.Write(message);
                 w.Write((ushort)0);
                 w.Write(1);
-                Done(w, done, 0x02, 0);
+                Done(w, done, 0x03, 0);
             }
             if (procedure)
             {

@@ -44,8 +44,10 @@ public class SqlDataSourcePagesTests
     public void CustomizedGridViewShowsLevelsSelectsAndValidatesEdits()
     {
         browser.Get("DataBinding/pages/CustomizedGV.aspx");
-        Assert.Matches("<tr style=\"background-color:Blue;color:White;\">(?:(?!</tr>).)*Clark", Regex.Replace(browser.Html, "\\s+", " "));
-        Assert.DoesNotMatch("<tr style=\"background-color:Blue;color:White;\">(?:(?!</tr>).)*Adams", Regex.Replace(browser.Html, "\\s+", " "));
+        var blueRowOf = "<tr style=\"background-color:Blue;color:White;\">(?:(?!</tr>).)*";
+        var rows = Regex.Replace(browser.Html, "\\s+", " ");
+        Assert.Matches(blueRowOf + "Clark", rows);
+        Assert.DoesNotMatch(blueRowOf + "Adams", rows);
         browser.Click("Select", 0);
         Assert.Matches("value=\"PlayerID=1, LName=Adams, FName=Jack, JerseyNum=7, Level=Advanced, BDate=\\S*1990\"", browser.Html);
 
