@@ -129,7 +129,7 @@ Public Class ComponentBindingForm
     Private Sub DataParse(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
 
         'Check for a blank value.
-        If e.Value.Equals("") Then e.Value = #9/9/9999# Else e.Value = CDate(e.Value)
+        If e.Value.Equals("") Then e.Value = #9/9/9999# Else e.Value = Date.ParseExact(e.Value, "dd-MM-yyyy", Nothing)
 
     End Sub
 

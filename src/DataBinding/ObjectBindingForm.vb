@@ -79,13 +79,15 @@ Partial Public Class ObjectBindingForm
         ' Check for out of range
         If manager.Position < 0 OrElse manager.Position >= manager.Count Then Exit Sub
 
+        ' Stay in the same record; when the last one goes, step back before it is deleted, so that
+        ' Position never points past the shortened list.
+        Dim index As Integer = manager.Position
+        manager.Position = Math.Min(index, manager.Count - 2)
+
         ' Delete the item
-        manager.RemoveAt(manager.Position)
+        manager.RemoveAt(index)
         ' An ArrayList raises no change notice, so the bound controls are refreshed here.
         manager.Refresh()
-
-        ' Stay in the same record
-        manager.Position = Math.Min(manager.Position, manager.Count - 1)
 
         ' Called directly because the clamp can leave Position unchanged, so PositionChanged need
         ' not fire even though Count dropped.

@@ -42,6 +42,18 @@ Public Class FormTests
         Click(form, "btnDelete")
         Assert.Equal("2 of 3", Text(form, "lblRecord"))
         Assert.Equal("Ann", Text(form, "txtFirstName"))
+        ' Deleting the last record moves back to the one before it, until the list is empty.
+        Click(form, "btnLast")
+        Click(form, "btnDelete")
+        Assert.Equal("2 of 2", Text(form, "lblRecord"))
+        Assert.Equal("Ann", Text(form, "txtFirstName"))
+        Assert.Equal("Ross", Text(form, "txtLastName"))
+        Assert.False(form.Controls("btnNext").Enabled)
+        Click(form, "btnDelete")
+        Click(form, "btnDelete")
+        Assert.Equal("0 of 0", Text(form, "lblRecord"))
+        Assert.False(form.Controls("btnFirst").Enabled)
+        Click(form, "btnDelete")
         form.Close()
     End Sub
 
@@ -59,7 +71,13 @@ Public Class FormTests
     Public Sub ComponentBindingFormFormatsAndParsesDatesAndNames()
         Dim form = Open(New DataBinding.ComponentBindingForm())
         Assert.Equal("03-01-1960", Text(form, "txtBirthDate"))
-        TypeAndLeave(form, "txtBirthDate", "1970-06-05")
+        ' Leaving the box untouched reads back the day-first text it shows, which keeps the date.
+        form.Controls("txtBirthDate").Focus()
+        form.Controls("chkMarried").Focus()
+        Click(form, "btnNext")
+        Click(form, "btnFirst")
+        Assert.Equal("03-01-1960", Text(form, "txtBirthDate"))
+        TypeAndLeave(form, "txtBirthDate", "05-06-1970")
         Click(form, "btnNext")
         Click(form, "btnFirst")
         Assert.Equal("05-06-1970", Text(form, "txtBirthDate"))
