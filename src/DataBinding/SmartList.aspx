@@ -8,7 +8,6 @@
     <asp:LinkButton id="LinkButton1" runat="server" Text="Search" OnClick="OnSearch" />
     <table><tr><td valign="top">
       <asp:DataList id="DataList1" runat="server" DataKeyField="employeeid" OnSelectedIndexChanged="HandleSelection">
-        <SelectedItemStyle BackColor="Gainsboro" />
         <ItemTemplate>
           <asp:LinkButton runat="server" CommandName="select"
             Text='<%# DataBinder.Eval(Container.DataItem, "lastname") + ", " + DataBinder.Eval(Container.DataItem, "firstname") %>' />

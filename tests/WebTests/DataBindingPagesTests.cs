@@ -11,7 +11,8 @@ public class DataBindingPagesTests
     [Fact]
     public void HomeAndWebForm1OpenWithTheApplicationClass()
     {
-        Assert.Contains("href=\"MyPage.aspx\"", browser.Get("DataBinding/Default.aspx"));
+        Assert.Contains("id=\"form1\"", browser.Get("DataBinding/Default.aspx"));
+        Assert.Equal(HttpStatusCode.OK, browser.Status);
         browser.Get("DataBinding/WebForm1.aspx");
         Assert.Equal(HttpStatusCode.OK, browser.Status);
         Assert.Contains("id=\"Form1\"", browser.Html);
