@@ -26,8 +26,17 @@ namespace databinding
 			// Open connection
 			oConn.Open();
 
-			// Create a new DataReader
-			SqlDataReader rdr = oCmd.ExecuteReader(CommandBehavior.CloseConnection);
+			// Create a new DataReader; a failed command closes the connection it opened
+			SqlDataReader rdr;
+			try
+			{
+				rdr = oCmd.ExecuteReader(CommandBehavior.CloseConnection);
+			}
+			catch
+			{
+				oConn.Close();
+				throw;
+			}
 
 			// Return the data reader to the caller
 			return rdr;

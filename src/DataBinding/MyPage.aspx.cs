@@ -61,7 +61,7 @@ namespace databinding
 		public void OnSelect(Object sender, EventArgs e)
 		{
 			grid.RowSelectFilter = txtCondition.Text;
-			lblMsg.Text = grid.RowSelectFilter;
+			lblMsg.Text = Server.HtmlEncode(grid.RowSelectFilter);
 			UpdateDataView();
 		}
 

@@ -25,13 +25,20 @@ namespace databinding
 		{
 			int ID = (int) DataList1.DataKeys[DataList1.SelectedIndex];
 			System.Data.SqlClient.SqlDataReader dr = DataHelper.GetDataReader("SELECT title, hiredate, country, notes FROM Employees WHERE employeeid = " + ID.ToString());
-			dr.Read();
-			theLabel.Text = "<b>" + dr["title"] + "</b><br>";
-			DateTime dt = System.Convert.ToDateTime(dr["hiredate"]);
-			theLabel.Text += "Hired on " + dt.ToShortDateString() + " from " + dr["country"] + "<hr>";
-			theLabel.Text += "<i>" + dr["Notes"] + "</i>";
-			btnUnselect.Visible = true;
-			dr.Close();
+			try
+			{
+				if (!dr.Read())
+					return;
+				theLabel.Text = "<b>" + dr["title"] + "</b><br>";
+				DateTime dt = System.Convert.ToDateTime(dr["hiredate"]);
+				theLabel.Text += "Hired on " + dt.ToShortDateString() + " from " + dr["country"] + "<hr>";
+				theLabel.Text += "<i>" + dr["Notes"] + "</i>";
+				btnUnselect.Visible = true;
+			}
+			finally
+			{
+				dr.Close();
+			}
 		}
 
 		protected void RemoveSelection(Object sender, EventArgs e)

@@ -75,8 +75,14 @@ namespace databinding
 			cm.Parameters.Add("@id",id);
 			cm.Parameters.Add("@f",first);
 			cm.Parameters.Add("@l",last);
-			cm.ExecuteNonQuery();
-			conn.Close();
+			try
+			{
+				cm.ExecuteNonQuery();
+			}
+			finally
+			{
+				conn.Close();
+			}
 		}
 
 		private void DataList1_UpdateCommand(object source, System.Web.UI.WebControls.DataListCommandEventArgs e)

@@ -37,7 +37,7 @@ public class DataBindingPagesTests
         Assert.DoesNotContain("Varga", browser.Html);
 
         browser.Click("Select", 0, "txtCondition", "employeeid > 5");
-        Assert.Contains("<span id=\"lblMsg\">employeeid > 5</span>", browser.Html);
+        Assert.Contains("<span id=\"lblMsg\">employeeid &gt; 5</span>", browser.Html);
         Assert.Equal(1, Count(browser.Html, "background-color:SkyBlue"));
         browser.Click("[ 1 ]");
         Assert.Equal(3, Count(browser.Html, "background-color:SkyBlue"));
@@ -128,8 +128,8 @@ public class DataBindingPagesTests
     [Fact]
     public void HyperlinksLinkEachEmployeeToMoreInfo()
     {
-        browser.Get("DataBinding/datagrid/Hyperlinks.aspx");
-        Assert.Contains("http://127.0.0.1:8080/DataBinding/datagrid/Hyperlinks.aspx<hr>", browser.Html);
+        browser.Get("DataBinding/datagrid/Hyperlinks.aspx?cmp=1%3C2");
+        Assert.Contains("http://127.0.0.1:8080/DataBinding/datagrid/Hyperlinks.aspx?cmp=1&lt;2<hr>", browser.Html);
         browser.Click("Load", 0, "txtCommand", "SELECT * FROM Employees");
         Assert.Contains("<a href=\"moreinfo.aspx?id=3\">Hudson</a>", browser.Html);
     }
@@ -140,6 +140,8 @@ public class DataBindingPagesTests
         Assert.Contains("<b>3 - Hudson, Ellen</b><br>Sales Representative<hr><i>Studied chemistry before sales.</i>",
             browser.Get("DataBinding/datagrid/moreinfo.aspx?id=3"));
         Assert.Equal("Neplatné ID.", browser.Get("DataBinding/datagrid/moreinfo.aspx?id=0"));
+        Assert.Contains("<span id=\"MoreInfo\">Neplatné ID.</span>", browser.Get("DataBinding/datagrid/moreinfo.aspx?id=99"));
+        Assert.Equal(HttpStatusCode.OK, browser.Status);
         Assert.Equal("Neplatné ID.", browser.Get("DataBinding/datagrid/moreinfo.aspx"));
     }
 }

@@ -32,7 +32,7 @@ namespace databinding.datagrid
 
 		private void Page_Load(object sender, System.EventArgs e)
 		{
-			lblURL.Text = Request.Url + "<hr>";
+			lblURL.Text = Server.HtmlEncode(Request.Url.ToString()) + "<hr>";
 		}
 
 		#region Web Form Designer generated code

@@ -20,8 +20,10 @@ namespace databinding.datagrid
 		public void GetMoreInfo(int nEmpID)
 		{
 			System.Data.SqlClient.SqlDataReader reader = DataHelper.GetDataReader("SELECT * FROM Employees WHERE employeeid = " + nEmpID.ToString());
-			reader.Read();
-			MoreInfo.Text = BuildMoreInfoText(reader);
+			if (reader.Read())
+				MoreInfo.Text = BuildMoreInfoText(reader);
+			else
+				MoreInfo.Text = "Neplatné ID.";
 			reader.Close();
 		}
 
@@ -44,7 +46,8 @@ namespace databinding.datagrid
 
 		private void Page_Load(object sender, System.EventArgs e)
 		{
-			int nEmpID = Convert.ToInt16(Request["id"]);
+			int nEmpID;
+			Int32.TryParse(Request["id"], out nEmpID);
 			if (nEmpID < 1)
 			{
 				Response.Write("Neplatné ID.");
