@@ -24,7 +24,7 @@ namespace dbdemo
 
 		private void Page_Load(object sender, System.EventArgs e)
 		{
-			if (IsPostBack == false)
+			if (IsPostBack == false || Session["MyData"] == null)
 			{
 				DataSet ds = databinding.DataHelper.GetDataSet("SELECT employeeid, firstname, lastname FROM Employees", "EmpTable");
 
